@@ -1,0 +1,8 @@
+''' <summary>
+''' Shared fields: one copy per process, read and written from anywhere.
+''' </summary>
+Public Class VR2
+    Public Shared gsAddress As String
+    Public Shared gsQueryGUID As String
+    Public Shared gblTurnOffKiosk As Boolean
+End Class
