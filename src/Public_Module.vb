@@ -14,7 +14,7 @@ Public Class SecureBrowser
             End Try
         End Get
     End Property
-    Public Shared ReadOnly Property prpCALLEMEX_Phone() As String
+    Public Shared ReadOnly Property prpSMT_Phone() As String
         Get
             Try
                 ' Returns Nothing when the key is absent from the config file.

@@ -101,7 +101,7 @@ Public Class frmSB
             clsMain.LogEx(ex, SecureBrowserClass.SecureBrowser_Mode.None, False)
         End Try
     End Sub
-    Private Sub wb1_DocumentComplete(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent)
+    Private Sub wb1_DocumentComplete(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs) Handles wb1.DocumentCompleted
         Try
             ' When the closer page finishes loading, close the form. Closing then sees gsAddress
             ' equal to the closer URL and lets it through.
@@ -115,12 +115,12 @@ Public Class frmSB
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
-    Private Sub wb1_BeforeNavigate2(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_BeforeNavigate2Event)
+    Private Sub wb1_BeforeNavigate2(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs) Handles wb1.Navigating
         ' The wait cursor lasts until DocumentComplete resets it to the default.
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
     End Sub
-    Private Sub wb1_ProgressChange(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_ProgressChangeEvent)
+    Private Sub wb1_ProgressChange(ByVal sender As Object, ByVal e As WebBrowserProgressChangedEventArgs) Handles wb1.ProgressChanged
         Try
         Catch ex As Exception
             clsMain.LogEx(ex, Get_Mode, False)

@@ -325,6 +325,8 @@ Public Class frmStartUp
                 oForm.WindowState = FormWindowState.Maximized
             ElseIf optProctor.Checked = True Then
                 oForm.Tag = SecureBrowserClass.SecureBrowser_Mode.Proctor
+                oAuthentication_State = Authenticate()
+                If oAuthentication_State <> enumAuthentication_States.MAC_Address_Registered_Yes Then Exit Sub
                 VR2.gsAddress = sAddress & _
                     "?Function=Proctor" & _
                     "&GUID=" & VR2.gsQueryGUID & _

@@ -22,7 +22,7 @@ Namespace WebServices1
         
         Public Sub New()
             MyBase.New
-            Me.Url = "https://www.examhost.example/WebServices/WebService.asmx"
+            Me.Url = System.Configuration.ConfigurationSettings.AppSettings.Item("URL_WebService")
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false
