@@ -2,12 +2,8 @@ Public Class MacTests
 
     <Fact>
     Public Sub Display_MAC_shows_this_machines_address_centred_under_the_label()
-        Dim lsSeen As New List(Of String)
-        Drive(AddressOf RunMain,
-              Act(Sub() clsMain.gfrmStartUP.menuDisplay_MAC.PerformClick()),
-              Answer(DialogResult.OK, lsSeen),
-              Act(Sub() clsMain.gfrmStartUP.Close()))
-        Assert.Equal("This computer's MAC address is " & vbCrLf & vbCrLf & New String(" "c, 7) & ThisMachinesMac(), lsSeen.Single())
+        Assert.Equal("This computer's MAC address is " & vbCrLf & vbCrLf & New String(" "c, 7) & ThisMachinesMac(),
+                     MessageAfter(Sub() clsMain.gfrmStartUP.menuDisplay_MAC.PerformClick()))
     End Sub
 
     <Fact>

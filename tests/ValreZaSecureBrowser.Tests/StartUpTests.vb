@@ -24,13 +24,9 @@ Public Class StartUpTests
 
     <Fact>
     Public Sub Help_About_says_running_locally_and_this_year()
-        Dim lsSeen As New List(Of String)
-        Drive(AddressOf RunMain,
-              Act(Sub() clsMain.gfrmStartUP.menuHelp_About.PerformClick()),
-              Answer(DialogResult.OK, lsSeen),
-              Act(Sub() clsMain.gfrmStartUP.Close()))
-        Assert.Contains("Version Running locally.", lsSeen.Single())
-        Assert.Contains("2002 to " & Date.Today.Year, lsSeen.Single())
+        Dim sMessage As String = MessageAfter(Sub() clsMain.gfrmStartUP.menuHelp_About.PerformClick())
+        Assert.Contains("Version Running locally.", sMessage)
+        Assert.Contains("2002 to " & Date.Today.Year, sMessage)
     End Sub
 
     <Theory>

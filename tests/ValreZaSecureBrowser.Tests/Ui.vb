@@ -66,6 +66,13 @@ Friend Module Ui
                End Function
     End Function
 
+    ''' <summary>Starts the program, runs action on its start-up window and answers the message that follows: its text.</summary>
+    Friend Function MessageAfter(ByVal action As Action) As String
+        Dim lsSeen As New List(Of String)
+        Drive(AddressOf RunMain, Act(action), Answer(DialogResult.OK, lsSeen), Act(Sub() clsMain.gfrmStartUP.Close()))
+        Return lsSeen.Single()
+    End Function
+
     Friend Function CallPrivate(ByVal target As Object, ByVal sName As String, ByVal ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
