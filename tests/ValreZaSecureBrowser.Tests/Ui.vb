@@ -18,17 +18,20 @@ Friend Module Ui
         Using oTimer As New Timer With {.Interval = 50}
             AddHandler oTimer.Tick,
                 Sub()
-                    Try
-                        If oFailure Is Nothing AndAlso iStep < steps.Length AndAlso steps(iStep)() Then iStep += 1
-                        If oFailure Is Nothing AndAlso iStep = steps.Length AndAlso MessageBoxOpen() IsNot Nothing Then Throw New InvalidOperationException("Unexpected message: " & MessageText(MessageBoxOpen()))
-                        If oFailure Is Nothing AndAlso iStep < steps.Length AndAlso Date.Now > dtGiveUp Then Throw New TimeoutException("Step " & iStep & " never came to pass.")
-                    Catch oExcept As Exception
-                        oFailure = If(oFailure, oExcept)
-                        ' Closes the topmost window, one a tick, until the work returns.
-                        VR2.gsAddress = CloserAddress
-                        Dim oTop As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault()
-                        If oTop IsNot Nothing Then oTop.BeginInvoke(New Action(AddressOf oTop.Close))
-                    End Try
+                    If oFailure Is Nothing Then
+                        Try
+                            If iStep < steps.Length AndAlso steps(iStep)() Then iStep += 1
+                            If iStep = steps.Length AndAlso MessageBoxOpen() IsNot Nothing Then Throw New InvalidOperationException("Unexpected message: " & MessageText(MessageBoxOpen()))
+                            If iStep < steps.Length AndAlso Date.Now > dtGiveUp Then Throw New TimeoutException("Step " & iStep & " never came to pass.")
+                            Return
+                        Catch oExcept As Exception
+                            oFailure = oExcept
+                        End Try
+                    End If
+                    ' After a failure: closes the topmost window, one a tick, until the work returns.
+                    VR2.gsAddress = CloserAddress
+                    Dim oTop As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault()
+                    If oTop IsNot Nothing Then oTop.BeginInvoke(New Action(AddressOf oTop.Close))
                 End Sub
             oTimer.Start()
             work()
