@@ -13,9 +13,12 @@ Module SecureBrowserModule
             eProcess = New Process()
             eProcess.StartInfo = startInfo
             eProcess.Start()
-            ' Waits so the shell is gone before returning. Failures are ignored.
+            ' Waits so the shell is gone before returning. A failure goes to the caller, which
+            ' then opens no exam window.
             eProcess.WaitForExit()
+            eProcess.Dispose()
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub

@@ -100,7 +100,6 @@ Public Class frmStartUp
             MessageBox.Show(sMessage, "Northwind SecureBrowser")
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
-            MsgBox(oExcept.Message)
             clsMain.LogEx(oExcept, Get_Mode, False)
         End Try
 
@@ -110,7 +109,6 @@ Public Class frmStartUp
         Try
             Set_Radio_Picture_States()
         Catch oExcept As Exception
-            MsgBox(oExcept.Message)
             MsgBox(oExcept.Message)
             clsMain.LogEx(oExcept, Get_Mode, False)
         End Try
@@ -372,14 +370,15 @@ Public Class frmStartUp
                     sMac = MO("MacAddress").ToString()
                     Return sMac
                 End If
+                MO.Dispose()
             Next
 
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
             clsMain.LogEx(oExcept, Get_Mode, False)
         Finally
-            ' Only the last enumerated object is still referenced here, so only that one is
-            ' disposed.
+            ' Objects passed over are disposed in the loop; the one whose address is returned is
+            ' disposed here.
             If MO IsNot Nothing Then
                 MO.Dispose()
             End If

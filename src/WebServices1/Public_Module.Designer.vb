@@ -39,7 +39,7 @@ Namespace WebServices1
         
         Public Event Validate_MACCompleted As Validate_MACCompletedEventHandler
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://localhost/examhost.example/WebServices/Email_ProfileVerification", RequestNamespace:="https://localhost/examhost.example/WebServices", ResponseNamespace:="https://localhost/examhost.example/WebServices", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("https://localhost/examhost.example/WebServices/Email_ProfileVerification", RequestNamespace:="https://localhost/examhost.example/WebServices", ResponseNamespace:="https://localhost/examhost.example/WebServices", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
         Public Function Email_ProfileVerification(ByVal iID_User As Integer) As Boolean
             Dim results() As Object = Me.Invoke("Email_ProfileVerification", New Object() {iID_User})
             Return CType(results(0),Boolean)

@@ -50,6 +50,31 @@ Public Class ProctorTests
     End Sub
 
     <Fact>
+    Public Sub Email_ProfileVerification_is_sent_with_the_services_own_SOAP_action()
+        Const sURL As String = "http://localhost:8092/WebServices/WebService.asmx"
+        Dim sAction As String = Nothing
+        Using oListener As New Net.HttpListener()
+            oListener.Prefixes.Add(sURL & "/")
+            oListener.Start()
+            oListener.GetContextAsync().ContinueWith(
+                Sub(t)
+                    sAction = t.Result.Request.Headers("SOAPAction")
+                    Dim aReply As Byte() = Text.Encoding.UTF8.GetBytes(
+                        <soap:Envelope xmlns:soap="http://schemas.xmlsoap.org/soap/envelope/"><soap:Body>
+                            <Email_ProfileVerificationResponse xmlns="https://localhost/examhost.example/WebServices">
+                                <Email_ProfileVerificationResult>true</Email_ProfileVerificationResult>
+                            </Email_ProfileVerificationResponse>
+                        </soap:Body></soap:Envelope>.ToString())
+                    t.Result.Response.ContentType = "text/xml; charset=utf-8"
+                    t.Result.Response.OutputStream.Write(aReply, 0, aReply.Length)
+                    t.Result.Response.Close()
+                End Sub)
+            Assert.True(New WebServices1.WebService With {.Url = sURL}.Email_ProfileVerification(7))
+        End Using
+        Assert.Equal("""https://localhost/examhost.example/WebServices/Email_ProfileVerification""", sAction)
+    End Sub
+
+    <Fact>
     Public Sub Set_Form_Size_checks_and_fits_the_working_space()
         Dim oScreen As Screen = Screen.PrimaryScreen
         Dim oArea As FieldInfo = GetType(Screen).GetField("workarea", BindingFlags.NonPublic Or BindingFlags.Instance)
