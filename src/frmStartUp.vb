@@ -181,10 +181,10 @@ Public Class frmStartUp
         ' registered and clears the GUID.
         Dim sItemLine() As String = sXML.Split("|")
         If sItemLine(0) = "1" Then
-            VR2.gsQueryGUID = sItemLine(1)
+            GlobalVariables.gsQueryGUID = sItemLine(1)
             oReturn = enumAuthentication_States.MAC_Address_Registered_Yes
         Else
-            VR2.gsQueryGUID = Nothing
+            GlobalVariables.gsQueryGUID = Nothing
             MessageBox.Show("This software is not registered with Northwind Exams, Inc." & _
                             ControlChars.NewLine & ControlChars.NewLine & _
                             "To register please call Northwind with your MAC address at " & _
@@ -312,7 +312,7 @@ Public Class frmStartUp
             Dim sAddress As String = SecureBrowser.prpURL_Root & sQueryParams
             If optExam.Checked = True Then
                 oForm.Tag = SecureBrowserClass.SecureBrowser_Mode.Exam
-                VR2.gsAddress = _
+                GlobalVariables.gsAddress = _
                     "https://www.northwind.example/ExamV2008/Default.aspx?FromSBLite=TRUE"
 
                 ' Exam mode uses the full screen bounds, not the working area, and skips the
@@ -325,9 +325,9 @@ Public Class frmStartUp
                 oForm.Tag = SecureBrowserClass.SecureBrowser_Mode.Proctor
                 oAuthentication_State = Authenticate()
                 If oAuthentication_State <> enumAuthentication_States.MAC_Address_Registered_Yes Then Exit Sub
-                VR2.gsAddress = sAddress & _
+                GlobalVariables.gsAddress = sAddress & _
                     "?Function=Proctor" & _
-                    "&GUID=" & VR2.gsQueryGUID & _
+                    "&GUID=" & GlobalVariables.gsQueryGUID & _
                     "&GUID_TYPE=Proctor"
                 oForm.WindowState = FormWindowState.Normal
                 ' Exit Sub still runs the Finally block, which disposes the form and resets the

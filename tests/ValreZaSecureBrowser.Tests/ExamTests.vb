@@ -3,7 +3,7 @@ Public Class ExamTests
     Public Sub New()
         ' An exam closed with Yes leaves both flags set, and any browser window closed after it starts the shell again.
         gblExam = False
-        VR2.gblTurnOffKiosk = False
+        GlobalVariables.gblTurnOffKiosk = False
     End Sub
 
     Private Function OpenExamWindow(ByVal found As Action(Of frmSB)) As Func(Of Boolean)
@@ -27,10 +27,10 @@ Public Class ExamTests
             Drive(AddressOf RunMain,
                   Act(Sub() clsMain.gfrmStartUP.cmdProcess.PerformClick()),
                   OpenExamWindow(Sub(f)
-                                     oExam = f : oMode = f.Tag : sAddress = VR2.gsAddress
+                                     oExam = f : oMode = f.Tag : sAddress = GlobalVariables.gsAddress
                                  End Sub),
                   Act(Sub()
-                          VR2.gsAddress = CloserAddress
+                          GlobalVariables.gsAddress = CloserAddress
                           oExam.Close()
                       End Sub),
                   Act(Sub() clsMain.gfrmStartUP.Close()))
@@ -57,7 +57,7 @@ Public Class ExamTests
                   Answer(DialogResult.No, lsSeen),
                   Function()
                       bOpenAfterNo = oExam.Visible
-                      bKioskOffAfterNo = VR2.gblTurnOffKiosk OrElse ProcessesNamed("Explorer.exe").Any()
+                      bKioskOffAfterNo = GlobalVariables.gblTurnOffKiosk OrElse ProcessesNamed("Explorer.exe").Any()
                       Return True
                   End Function,
                   Act(Sub() oExam.Close()),
@@ -67,7 +67,7 @@ Public Class ExamTests
             Assert.Equal({"Are you sure you want to shutdown SecureBrowser" & vbCrLf, "Are you sure you want to shutdown SecureBrowser" & vbCrLf}, lsSeen)
             Assert.True(bOpenAfterNo)
             Assert.False(bKioskOffAfterNo)
-            Assert.Equal(CloserAddress, VR2.gsAddress)
+            Assert.Equal(CloserAddress, GlobalVariables.gsAddress)
             Assert.NotEmpty(ProcessesNamed("Explorer.exe"))
         Finally
             For Each oShell As Process In ProcessesNamed("Explorer.exe")
@@ -79,28 +79,28 @@ Public Class ExamTests
     <Fact>
     Public Sub A_proctor_window_closes_without_asking()
         Dim oProctor As New frmSB With {.Tag = SecureBrowserClass.SecureBrowser_Mode.Proctor}
-        VR2.gsAddress = SecureBrowser.prpURL_Root & "/Default.aspx"
+        GlobalVariables.gsAddress = SecureBrowser.prpURL_Root & "/Default.aspx"
         Drive(Sub() oProctor.ShowDialog(), Act(AddressOf oProctor.Close))
         Assert.False(oProctor.Visible)
-        Assert.Equal(CloserAddress, VR2.gsAddress)
+        Assert.Equal(CloserAddress, GlobalVariables.gsAddress)
     End Sub
 
     <Fact>
     Public Sub Navigation_shows_the_wait_cursor_and_the_closer_page_closes_the_window()
         Dim oBrowser As New frmSB
         Dim oNavigating As Cursor = Nothing, oCompleted As Cursor = Nothing
-        VR2.gsAddress = SecureBrowser.prpURL_Root & "/Default.aspx"
+        GlobalVariables.gsAddress = SecureBrowser.prpURL_Root & "/Default.aspx"
         Dim Raise = Sub(sEvent As String, e As EventArgs) CallPrivate(oBrowser.wb1, sEvent, e)
         Drive(Sub() oBrowser.ShowDialog(),
               Act(Sub()
-                      Raise("OnNavigating", New WebBrowserNavigatingEventArgs(New Uri(VR2.gsAddress), ""))
+                      Raise("OnNavigating", New WebBrowserNavigatingEventArgs(New Uri(GlobalVariables.gsAddress), ""))
                       oNavigating = Cursor.Current
-                      Raise("OnDocumentCompleted", New WebBrowserDocumentCompletedEventArgs(New Uri(VR2.gsAddress)))
+                      Raise("OnDocumentCompleted", New WebBrowserDocumentCompletedEventArgs(New Uri(GlobalVariables.gsAddress)))
                       oCompleted = Cursor.Current
                   End Sub),
               Act(Sub()
-                      VR2.gsAddress = CloserAddress
-                      Raise("OnDocumentCompleted", New WebBrowserDocumentCompletedEventArgs(New Uri(VR2.gsAddress)))
+                      GlobalVariables.gsAddress = CloserAddress
+                      Raise("OnDocumentCompleted", New WebBrowserDocumentCompletedEventArgs(New Uri(GlobalVariables.gsAddress)))
                   End Sub))
         Assert.Equal(Cursors.WaitCursor, oNavigating)
         Assert.Equal(Cursors.Default, oCompleted)

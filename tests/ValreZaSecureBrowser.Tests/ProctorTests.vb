@@ -26,14 +26,14 @@ Public Class ProctorTests
         Dim bBrowserOpened As Boolean
         Try
             Assert.Equal("Serving Validate_MAC at " & sURL, oService.StandardOutput.ReadLine())
-            VR2.gsQueryGUID = Nothing
+            GlobalVariables.gsQueryGUID = Nothing
             Drive(AddressOf RunMain, ProctorStart(lsSeen, Sub(b) bBrowserOpened = b))
         Finally
             oService.Kill()
         End Try
         Assert.Contains("This software is not registered", lsSeen.Single())
         Assert.EndsWith("with your MAC address at " & ConfigurationManager.AppSettings("CALLEMEX_Phone") & ".", lsSeen.Single())
-        Assert.Null(VR2.gsQueryGUID)
+        Assert.Null(GlobalVariables.gsQueryGUID)
         Assert.False(bBrowserOpened)
         Assert.Contains("Validate_MAC: " & ThisMachinesMac().Replace(":", ""), oService.StandardOutput.ReadToEnd())
     End Sub

@@ -29,7 +29,7 @@ Friend Module Ui
                         End Try
                     End If
                     ' After a failure: closes the topmost window, one a tick, until the work returns.
-                    VR2.gsAddress = CloserAddress
+                    GlobalVariables.gsAddress = CloserAddress
                     Dim oTop As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault()
                     If oTop IsNot Nothing Then oTop.BeginInvoke(New Action(AddressOf oTop.Close))
                 End Sub
