@@ -19,11 +19,11 @@ Public Class frmSB
         Dim sClose As String = ""
         Dim iRes As DialogResult
         Try
-            ' The closer URL must be built the same way here and in DocumentComplete, because both
-            ' compare it to gsAddress by exact string.
+            ' The closer URL must be built the same way here and in wb1_DocumentCompleted, because
+            ' both compare it to gsAddress by exact string.
             sClose = prpURL_Root + "/SB_Closer.aspx"
             ' The closer page is already loading or loaded, so this close came from
-            ' DocumentComplete and must go through without prompting again.
+            ' wb1_DocumentCompleted and must go through without prompting again.
             If gsAddress = sClose Then Exit Sub
             ' Only Exam mode asks for confirmation. Button2 makes No the default, so pressing
             ' Enter does not shut down.
@@ -101,7 +101,7 @@ Public Class frmSB
             clsMain.LogEx(ex, SecureBrowserClass.SecureBrowser_Mode.None, False)
         End Try
     End Sub
-    Private Sub wb1_DocumentComplete(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs) Handles wb1.DocumentCompleted
+    Private Sub wb1_DocumentCompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs) Handles wb1.DocumentCompleted
         Try
             ' When the closer page finishes loading, close the form. Closing then sees gsAddress
             ' equal to the closer URL and lets it through.
@@ -109,18 +109,18 @@ Public Class frmSB
         Catch ex As Exception
             clsMain.LogEx(ex, Get_Mode, False)
         Finally
-            ' The cursor is reset even if Close throws, so the wait cursor from BeforeNavigate2
+            ' The cursor is reset even if Close throws, so the wait cursor from wb1_Navigating
             ' never stays stuck.
             System.Windows.Forms.Cursor.Current = Cursors.Default
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
-    Private Sub wb1_BeforeNavigate2(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs) Handles wb1.Navigating
-        ' The wait cursor lasts until DocumentComplete resets it to the default.
+    Private Sub wb1_Navigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs) Handles wb1.Navigating
+        ' The wait cursor lasts until wb1_DocumentCompleted resets it to the default.
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
     End Sub
-    Private Sub wb1_ProgressChange(ByVal sender As Object, ByVal e As WebBrowserProgressChangedEventArgs) Handles wb1.ProgressChanged
+    Private Sub wb1_ProgressChanged(ByVal sender As Object, ByVal e As WebBrowserProgressChangedEventArgs) Handles wb1.ProgressChanged
         Try
         Catch ex As Exception
             clsMain.LogEx(ex, Get_Mode, False)

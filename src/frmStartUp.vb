@@ -114,7 +114,7 @@ Public Class frmStartUp
         End Try
     End Sub
 
-    Private Sub optRoster_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optProctor.CheckedChanged
+    Private Sub optProctor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optProctor.CheckedChanged
         Try
             Set_Radio_Picture_States()
         Catch oExcept As Exception
@@ -459,8 +459,8 @@ Public Class frmStartUp
         For Each thisproc In aryProcesses
             ' Process names carry no extension, so the name is uppercased and trimmed before
             ' comparing.
-            Dim currentPorcess As String = thisproc.ProcessName.ToString.ToUpper.Trim
-            If currentPorcess = "IEXPLORE" Then
+            Dim currentProcessName As String = thisproc.ProcessName.ToString.ToUpper.Trim
+            If currentProcessName = "IEXPLORE" Then
                 Try
                     thisproc.Kill()
                 Catch excpt As Exception
