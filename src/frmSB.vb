@@ -113,11 +113,9 @@ Public Class frmSB
             ' never stays stuck.
             System.Windows.Forms.Cursor.Current = Cursors.Default
         End Try
-        System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
     Private Sub wb1_Navigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs) Handles wb1.Navigating
         ' The wait cursor lasts until wb1_DocumentCompleted resets it to the default.
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor ' This will give an hourglass cursor until the page completes
     End Sub
     Private Sub wb1_ProgressChanged(ByVal sender As Object, ByVal e As WebBrowserProgressChangedEventArgs) Handles wb1.ProgressChanged
@@ -147,9 +145,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -170,9 +165,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -188,9 +180,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -206,9 +195,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -224,9 +210,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -242,9 +225,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -260,9 +240,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -278,9 +255,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -296,9 +270,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 
@@ -314,9 +285,6 @@ Public Class frmSB
     Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
         Try
             Dim axBrowser As Object
-            Dim vaOut As Object
-
-            vaOut = Nothing
 
             axBrowser = wb1.ActiveXInstance
 

@@ -247,10 +247,8 @@ Public Class frmStartUp
                 Return New Size(0, 0)
             End If
             oScreen = Screen.PrimaryScreen
-            With oScreen
-                Dim oScreens As Rectangle = oScreen.Bounds
-                Return New Size(oScreens.Width, oScreens.Height)
-            End With
+            Dim oBounds As Rectangle = oScreen.Bounds
+            Return New Size(oBounds.Width, oBounds.Height)
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
             clsMain.LogEx(oExcept, Get_Mode, False)
@@ -270,10 +268,8 @@ Public Class frmStartUp
                 Return oSize_WorkingSpace_Default
             End If
             oScreen = Screen.PrimaryScreen
-            With oScreen
-                Dim oScreens As Rectangle = oScreen.WorkingArea
-                Return New Size(oScreens.Width, oScreens.Height)
-            End With
+            Dim oWorkingArea As Rectangle = oScreen.WorkingArea
+            Return New Size(oWorkingArea.Width, oWorkingArea.Height)
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
             clsMain.LogEx(oExcept, Get_Mode, False)
@@ -459,13 +455,13 @@ Public Class frmStartUp
         For Each thisproc In aryProcesses
             ' Process names carry no extension, so the name is uppercased and trimmed before
             ' comparing.
-            Dim currentProcessName As String = thisproc.ProcessName.ToString.ToUpper.Trim
+            Dim currentProcessName As String = thisproc.ProcessName.ToUpper.Trim
             If currentProcessName = "IEXPLORE" Then
                 Try
                     thisproc.Kill()
                 Catch excpt As Exception
                     ' A failed kill is reported and the loop goes on to the remaining processes.
-                    MsgBox("KillProcess Error:" & ControlChars.NewLine & excpt.Message.ToString)
+                    MsgBox("KillProcess Error:" & ControlChars.NewLine & excpt.Message)
                 End Try
             End If
         Next thisproc
