@@ -127,13 +127,13 @@ Public Class frmSB
     End Sub
     Private Function Get_Mode() As SecureBrowserClass.SecureBrowser_Mode
         Try
-            ' Tag carries the mode as a number: 1 is Exam, 2 is Proctor, and anything missing,
-            ' non-numeric or other is None.
+            ' Tag carries the mode as a SecureBrowser_Mode value; anything missing, non-numeric or
+            ' other is None.
             If Me.Tag Is Nothing OrElse Not IsNumeric(Me.Tag) Then Return SecureBrowserClass.SecureBrowser_Mode.None
             Select Case CInt(Me.Tag)
-                Case 1
+                Case SecureBrowserClass.SecureBrowser_Mode.Exam
                     Return SecureBrowserClass.SecureBrowser_Mode.Exam
-                Case 2
+                Case SecureBrowserClass.SecureBrowser_Mode.Proctor
                     Return SecureBrowserClass.SecureBrowser_Mode.Proctor
                 Case Else
                     Return SecureBrowserClass.SecureBrowser_Mode.None

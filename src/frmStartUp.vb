@@ -393,10 +393,10 @@ Public Class frmStartUp
             Dim oSize_WorkingSpace As Size = Get_Size_WorkingSpace(oSize_WorkingSpace_Default)
             ' Only the working area is checked against 1020 x 690; the 1024 x 768 resolution in
             ' the message is not tested. On failure the caller abandons opening the browser.
-            If oSize_WorkingSpace.Width < 1020 OrElse oSize_WorkingSpace.Height < 690 Then
+            If oSize_WorkingSpace.Width < oSize_WorkingSpace_Default.Width OrElse oSize_WorkingSpace.Height < oSize_WorkingSpace_Default.Height Then
                 Dim oSize_Screen As Size = Get_Size_Screen()
                 MessageBox.Show("There is insufficient desktop space to run Northwind exams." & ControlChars.NewLine & ControlChars.NewLine & _
-                                "Testing sites are required to provide computer stations with a minimum screen resolution of " & 1024 & " x " & 768 & " and a minimum working space of " & 1020 & " x " & 690 & ". The 'working space' is the desktop area of the screen, excluding taskbars, docked windows, and docked tool bars." & ControlChars.NewLine & ControlChars.NewLine & _
+                                "Testing sites are required to provide computer stations with a minimum screen resolution of 1024 x 768 and a minimum working space of " & oSize_WorkingSpace_Default.Width & " x " & oSize_WorkingSpace_Default.Height & ". The 'working space' is the desktop area of the screen, excluding taskbars, docked windows, and docked tool bars." & ControlChars.NewLine & ControlChars.NewLine & _
                                 "This computer station's present resolution is " & oSize_Screen.Width & " x " & oSize_Screen.Height & " and it's working space is " & oSize_WorkingSpace.Width & " x " & oSize_WorkingSpace.Height & ". Northwind exams cannot be run on this station until the resolution and/or working space is corrected.", _
                                 "Northwind SecureBrowser Requirements", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
