@@ -4,22 +4,18 @@ Module SecureBrowserModule
 
     Public gblExam As Boolean
     Public Sub StartKioskMode()
-        Try
-            Dim eProcess As Process
-            Dim startInfo As ProcessStartInfo
-            ' Forcibly ends every explorer.exe process, removing the taskbar and desktop shell.
-            startInfo = New ProcessStartInfo("taskkill", "/F /IM explorer.exe")
-            startInfo.WindowStyle = ProcessWindowStyle.Hidden
-            eProcess = New Process()
-            eProcess.StartInfo = startInfo
-            eProcess.Start()
-            ' Waits so the shell is gone before returning. A failure goes to the caller, which
-            ' then opens no exam window.
-            eProcess.WaitForExit()
-            eProcess.Dispose()
-        Catch ex As Exception
-            Throw
-        End Try
+        Dim eProcess As Process
+        Dim startInfo As ProcessStartInfo
+        ' Forcibly ends every explorer.exe process, removing the taskbar and desktop shell.
+        startInfo = New ProcessStartInfo("taskkill", "/F /IM explorer.exe")
+        startInfo.WindowStyle = ProcessWindowStyle.Hidden
+        eProcess = New Process()
+        eProcess.StartInfo = startInfo
+        eProcess.Start()
+        ' Waits so the shell is gone before returning. A failure goes to the caller, which
+        ' then opens no exam window.
+        eProcess.WaitForExit()
+        eProcess.Dispose()
 
     End Sub
 

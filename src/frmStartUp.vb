@@ -163,12 +163,12 @@ Public Class frmStartUp
         sMAC = Get_AlphaNumeric_UpperCased(sMAC)
 
         Dim wsI As WebServices1.WebService = New WebServices1.WebService
-        Dim sXML As String
+        Dim sReply As String
         sbpStatus.Text = "Calling WebService..."
         ' Lets the status bar repaint before the web service call blocks the UI thread.
         Application.DoEvents()
         Try
-            sXML = wsI.Validate_MAC(sMAC)
+            sReply = wsI.Validate_MAC(sMAC)
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
             oReturn = enumAuthentication_States.Authentication_Process_Failure
@@ -179,7 +179,7 @@ Public Class frmStartUp
         ' The reply is pipe-delimited. Field 0 equal to "1" means registered, and field 1 is the
         ' GUID later put in the proctor query string. Any other first field counts as not
         ' registered and clears the GUID.
-        Dim sItemLine() As String = sXML.Split("|")
+        Dim sItemLine() As String = sReply.Split("|")
         If sItemLine(0) = "1" Then
             GlobalVariables.gsQueryGUID = sItemLine(1)
             oReturn = enumAuthentication_States.MAC_Address_Registered_Yes
