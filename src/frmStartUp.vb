@@ -1,4 +1,4 @@
-Imports System.Diagnostics 'included for Process.GetProcessess
+Imports System.Diagnostics 'included for Process.GetProcesses
 Imports System.Management
 Imports System.Windows.Forms
 
